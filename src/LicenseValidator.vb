@@ -9,20 +9,20 @@ Friend Module LicenseValidator
             Dim result As String = ""
             Dim bolShowLoadingForm As Boolean = True
 
-            Dim email As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData1", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", "")
-            Dim password As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData2", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
-            Dim savedData As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData3", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", "")
+            Dim email As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData1", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", "")
+            Dim password As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData2", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
+            Dim savedData As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData3", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", "")
 
             Dim appVersion As String
             If savedData = "" Then
                 result = failureValue
             Else
-                Dim appId As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData1", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", "")
-                Dim sysCodeKey As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData2", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
-                Dim savedDataKey As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData3", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
-                Dim serverKey As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData4", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
+                Dim appId As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData1", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", "")
+                Dim sysCodeKey As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData2", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
+                Dim savedDataKey As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData3", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
+                Dim serverKey As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData4", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
 
-                appVersion = ApplicationHost.AppInstance.Info.Title & " V" & ApplicationHost.AppInstance.Info.Version.Major & "." & ApplicationHost.AppInstance.Info.Version.Minor.ToString("00")
+                appVersion = My.Application.Info.Title & " V" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor.ToString("00")
 
                 savedData = AppSupport.EncodeText(savedData, 2)
                 savedData = AesTransform(savedData, False, savedDataKey)
@@ -74,13 +74,13 @@ Friend Module LicenseValidator
                 If dataMatched = False Then
                     ' The mismatch has already been reported.
                 ElseIf checkServer = True Then
-                    Dim lastCheckNow As DateTime = DateTime.ParseExact(AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData5", AppSupport.AppDataPath & "\Config-All.xdta", "", False, False, "", ""), 2), AppSupport.DateTimeFormat, System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None)
+                    Dim lastCheckNow As DateTime = DateTime.ParseExact(AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData5", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2), AppSupport.DateFormat, System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None)
                     Dim diffDateTime As TimeSpan = Date.UtcNow.Subtract(lastCheckNow)
                     If diffDateTime.TotalDays < 0 Then
                         MessageBox.Show("Sorry, Your computer time does not seems to be correct!", "Something Looks Wary!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         result = failureValue
                     Else
-                        AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData5", AppSupport.AppDataPath & "\Config-All.xdta", AppSupport.EncodeText(Date.UtcNow.ToString(AppSupport.DateTimeFormat), 1), False, False, "", "")
+                        AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData5", AppSupport.CommonDataPath & "\Config-All.xdta", AppSupport.EncodeText(Date.UtcNow.ToString(AppSupport.DateFormat), 1), False, False, "", "")
 
                         bolShowLoadingForm = False
 
@@ -117,7 +117,7 @@ Friend Module LicenseValidator
                                 joonResult = Nothing
                                 result = failureValue
                             Else
-                                AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData6", AppSupport.AppDataPath & "\Config-All.xdta", AppSupport.EncodeText(joonResult.StringOf("RenewDate"), 1), False, False, "", "")
+                                AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData6", AppSupport.CommonDataPath & "\Config-All.xdta", AppSupport.EncodeText(joonResult.StringOf("RenewDate"), 1), False, False, "", "")
                                 joonResult.Dispose()
                                 joonResult = Nothing
                                 result = successValue
@@ -147,7 +147,7 @@ Friend Module LicenseValidator
             End If
             Return result
         Catch ex As Exception
-            Dim strArray As String() = New String() {ApplicationHost.AppInstance.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
+            Dim strArray As String() = New String() {My.Application.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
             AppSupport.LogError(String.Concat(strArray), ex)
             Return failureValue
         End Try
@@ -288,7 +288,7 @@ Friend Module LicenseValidator
 
             Return retValue
         Catch ex As Exception
-            Dim strArray As String() = New String() {ApplicationHost.AppInstance.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
+            Dim strArray As String() = New String() {My.Application.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
             AppSupport.LogError(String.Concat(strArray), ex)
             Return String.Empty
         End Try
@@ -309,7 +309,7 @@ Friend Module LicenseValidator
 
             Return retValue
         Catch ex As Exception
-            Dim strArray As String() = New String() {ApplicationHost.AppInstance.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
+            Dim strArray As String() = New String() {My.Application.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
             AppSupport.LogError(String.Concat(strArray), ex)
             Return String.Empty
         End Try
@@ -330,7 +330,7 @@ Friend Module LicenseValidator
 
             Return retValue
         Catch ex As Exception
-            Dim strArray As String() = New String() {ApplicationHost.AppInstance.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
+            Dim strArray As String() = New String() {My.Application.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
             AppSupport.LogError(String.Concat(strArray), ex)
             Return String.Empty
         End Try
@@ -343,7 +343,7 @@ Friend Module LicenseValidator
                 .AppendString("AppID", appId)
                 .AppendString("SysCode", sysCode)
                 .AppendString("Mode", mode)
-                .AppendString("DateTime", DateTime.UtcNow.ToString(AppSupport.DateTimeFormat))
+                .AppendString("DateTime", DateTime.UtcNow.ToString(AppSupport.DateFormat))
             End With
             Dim jsonAll As String = joonObj_enc.Emit()
             joonObj_enc.Dispose()
@@ -379,7 +379,7 @@ Friend Module LicenseValidator
 
             Return _retValue
         Catch ex As Exception
-            Dim strArray As String() = New String() {ApplicationHost.AppInstance.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
+            Dim strArray As String() = New String() {My.Application.Info.Version.ToString, " -> ", MethodBase.GetCurrentMethod().DeclaringType.Name, " -> ", MethodBase.GetCurrentMethod().Name, " -> (", New StackFrame(1, True).GetMethod.Name, ")"}
             AppSupport.LogError(String.Concat(strArray), ex)
             Return "1"
         End Try

@@ -29,7 +29,7 @@ Partial Public Class MainForm
         Catch ex As Exception
 
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -63,7 +63,7 @@ Partial Public Class MainForm
             strPR &= Environment.NewLine & "etc." & Environment.NewLine
 
             Dim fiPR As New CustomFormInput
-            fiPR.GetCustomParameter(strPR, "Enter Page Range", "1", "", "", False)
+            fiPR.SetupInput(strPR, "Enter Page Range", "1", "", "", False)
             Dim PRResult As DialogResult = fiPR.ShowDialog()
             strPR = fiPR.txtInput.Text
             fiPR.Close()
@@ -147,7 +147,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
 
         End Try
 
@@ -173,7 +173,7 @@ Partial Public Class MainForm
             Next
 
         Catch ex As Exception
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
             ' On an exception an empty string is returned, which the caller treats as no
             ' input.
             Return String.Empty
@@ -201,7 +201,7 @@ Partial Public Class MainForm
         Catch ex As Exception
 
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
 
@@ -226,7 +226,7 @@ Partial Public Class MainForm
         Catch ex As Exception
 
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -250,7 +250,7 @@ Partial Public Class MainForm
         Catch ex As Exception
 
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -292,7 +292,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
 
         End Try
 
@@ -319,7 +319,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -334,7 +334,7 @@ Partial Public Class MainForm
 
 #Region "Extract Initialize"
 
-            Dim mPdf2 As New QPL_v1711.Library(If(AppSupport.Is64BitOS, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
+            Dim mPdf2 As New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
 
             mPdf2.UnlockKey("YOUR-LICENSE-KEY")
 
@@ -367,7 +367,7 @@ Partial Public Class MainForm
 
             ' Every preview writes the same file name in the working folder, overwriting the
             ' previous render.
-            mPdf2.SaveImageToFile(AppSupport.WorkingFolder & "\Render.bmp")
+            mPdf2.SaveImageToFile(AppSupport.TempFolder & "\Render.bmp")
 
             mPdf2 = Nothing
 
@@ -379,8 +379,8 @@ Partial Public Class MainForm
             ' The loader draws a copy and disposes the image from Image.FromFile, which
             ' releases its lock on the file. That lets the next line delete the file while the
             ' preview still shows the copy.
-            LoadImageIntoPictureBox(PrevForm.picPDF, AppSupport.WorkingFolder & "\Render.bmp", False, False)
-            File.Delete(AppSupport.WorkingFolder & "\Render.bmp")
+            LoadImageIntoPictureBox(PrevForm.picPDF, AppSupport.TempFolder & "\Render.bmp", False, False)
+            File.Delete(AppSupport.TempFolder & "\Render.bmp")
             PrevForm.ShowDialog()
             PrevForm.Close()
             PrevForm.Dispose()
@@ -394,7 +394,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -470,7 +470,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
 
@@ -505,7 +505,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -535,7 +535,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -590,8 +590,8 @@ Partial Public Class MainForm
             End If
 
             ' check hash of required DLL
-            If Not LicenseValidator.HashFile(AppSupport.ApplicationPath & "\PWM.dll") = "71FD73C25344DA6B008A97E05E5CF2F8" Then
-                MessageBox.Show("Sorry, You have changed/removed the following required file, Please re-install this software to fix this issue!" & Environment.NewLine & AppSupport.ApplicationPath & "\PWM.dll", "Required File Has Been Modified!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            If Not LicenseValidator.HashFile(AppSupport.AppPath & "\PWM.dll") = "71FD73C25344DA6B008A97E05E5CF2F8" Then
+                MessageBox.Show("Sorry, You have changed/removed the following required file, Please re-install this software to fix this issue!" & Environment.NewLine & AppSupport.AppPath & "\PWM.dll", "Required File Has Been Modified!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
 
@@ -599,7 +599,7 @@ Partial Public Class MainForm
             cmdStart.Enabled = False
             cmdStart.Text = "Working..."
 
-            Dim pT As New QPL_v1711.Library(If(AppSupport.Is64BitOS, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
+            Dim pT As New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
 
             pT.UnlockKey("YOUR-LICENSE-KEY")
 
@@ -674,7 +674,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            AppSupport.TraceError(ApplicationHost.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
 

@@ -83,7 +83,7 @@ Partial Public Class MainForm
         Catch ex As Exception
             ' Records the version, class, method and calling method; StackFrame(1) is the caller
             ' of this method.
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
@@ -101,16 +101,16 @@ Partial Public Class MainForm
             If Me.Text.IndexOf(" (Registered") = -1 Then
                 Exit Sub
             End If
-            savedDate = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "pData1", AppSupport.DataFolder & "\" & "Config-All.xdta", "", False, False, "", "")
+            savedDate = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "pData1", AppSupport.CommonDataPath & "\" & "Config-All.xdta", "", False, False, "", "")
             If savedDate = "" Then
                 ' On the first run this only records the time and sets the flag to 1, so the first
                 ' prompt comes 7 whole days later.
-                AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText(System.DateTime.Now.ToString, 1), False, False, "", "")
-                AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData2", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText("1", 1), False, False, "", "")
+                AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText(System.DateTime.Now.ToString, 1), False, False, "", "")
+                AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData2", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText("1", 1), False, False, "", "")
                 Exit Sub
             End If
 
-            savedDate = AppSupport.CryptText(savedDate, 2)
+            savedDate = AppSupport.EncodeText(savedDate, 2)
 
             ' CDate reads the text that DateTime.Now.ToString wrote, so both must use the same
             ' date format. Days counts whole days only, so 6 days 23 hours still exits.
@@ -119,7 +119,7 @@ Partial Public Class MainForm
             End If
             ' Text that does not convert to a number throws here. The exception is logged and no
             ' dialog is shown.
-            showFlag = CInt(AppSupport.CryptText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "pData2", AppSupport.DataFolder & "\" & "Config-All.xdta", "", False, False, "", ""), 2)) ' Read
+            showFlag = CInt(AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "pData2", AppSupport.CommonDataPath & "\" & "Config-All.xdta", "", False, False, "", ""), 2)) ' Read
 
             If showFlag = 0 Then
                 Exit Sub
@@ -140,21 +140,21 @@ Partial Public Class MainForm
             ' result changes nothing, so the next check asks again.
             Select Case MSG_R
                 Case Windows.Forms.DialogResult.Cancel
-                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText(System.DateTime.Now.ToString, 1), False, False, "", "")
-                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData2", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText("0", 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText(System.DateTime.Now.ToString, 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData2", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText("0", 1), False, False, "", "")
                 Case Windows.Forms.DialogResult.Yes
 
                     System.Diagnostics.Process.Start("https://www.bluefield.example/share.php?type=fb")
-                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText(System.DateTime.Now.ToString, 1), False, False, "", "")
-                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData2", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText("0", 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText(System.DateTime.Now.ToString, 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData2", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText("0", 1), False, False, "", "")
 
 
                 Case Windows.Forms.DialogResult.No
-                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.DataFolder & "\" & "Config-All.xdta", AppSupport.CryptText(System.DateTime.Now.ToString, 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "pData1", AppSupport.CommonDataPath & "\" & "Config-All.xdta", AppSupport.EncodeText(System.DateTime.Now.ToString, 1), False, False, "", "")
             End Select
 
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
     Private Sub EnablePInverseButton(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -162,12 +162,12 @@ Partial Public Class MainForm
             cmdPInverse.Enabled = True
 
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub
 
-    Private Sub MenuItem_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_9.Click
+    Private Sub MenuItem_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NinthMenuItem.Click
         Try
             ' My.Forms recreates a disposed default instance on its next access, so disposing it
             ' here does not break later About requests.
@@ -178,39 +178,39 @@ Partial Public Class MainForm
             End With
 
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
 
     End Sub
 
-    Private Sub MenuItem_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_6.Click
+    Private Sub MenuItem_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseMenuItemA.Click
         Try
             System.Diagnostics.Process.Start("https://www.bluefield.example/sign-in.php")
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
-    Private Sub MenuItem_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_10.Click
+    Private Sub MenuItem_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TenthMenuItem.Click
         Try
             Me.Close()
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
-    Private Sub MenuItem_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_1.Click
+    Private Sub MenuItem_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FirstMenuItem.Click
         Try
             ' Opens Help.pdf with whatever program the shell uses for the file. If the file is
             ' missing, the exception is logged.
-            System.Diagnostics.Process.Start(AppSupport.AppFolder & "\" & "Help.pdf")
+            System.Diagnostics.Process.Start(AppSupport.AppPath & "\" & "Help.pdf")
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
-    Private Sub MenuItem_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_7.Click
+    Private Sub MenuItem_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseMenuItemB.Click
         Try
             Dim RegForm As New RegForm
             With RegForm
@@ -220,11 +220,11 @@ Partial Public Class MainForm
             End With
             RegForm = Nothing
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
-    Private Sub MenuItem_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_2.Click
+    Private Sub MenuItem_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecondMenuItem.Click
         Try
 
             Dim strTemp As String = My.Application.Info.Title
@@ -236,11 +236,11 @@ Partial Public Class MainForm
             ' link builds the same name, so keep the two in step.
             System.Diagnostics.Process.Start("https://www.bluefield.example/" & strTemp & ".php?type=video")
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
-    Private Sub MenuItem_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_4.Click
+    Private Sub MenuItem_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FourthMenuItem.Click
         Try
             Dim strTemp As String = My.Application.Info.Title
             strTemp = strTemp.Replace(" ", "-")
@@ -248,7 +248,7 @@ Partial Public Class MainForm
             strTemp = strTemp.ToLower
             System.Diagnostics.Process.Start("https://www.bluefield.example/" & strTemp & ".php?type=updates")
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
@@ -273,7 +273,7 @@ Partial Public Class MainForm
                 files = Nothing
             End If
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
     Private Sub HandleFileDragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtSPDF.DragEnter
@@ -288,7 +288,7 @@ Partial Public Class MainForm
             End If
 
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
     End Sub

@@ -114,13 +114,13 @@ Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.Event
 
     If AppSupport.IsDebugMode = True Then
 
-        rReturn = TextHelper.GetPlaceholderText("tP4e", "BhSD", False)
+        rReturn = LicenseValidator.ValidateLicense("tP4e", "BhSD", False)
 
     ElseIf Argu2 = String.Empty Then
 
-        rReturn = TextHelper.GetPlaceholderText("tP4e", "BhSD", True)
+        rReturn = LicenseValidator.ValidateLicense("tP4e", "BhSD", True)
     Else
-        rReturn = TextHelper.GetPlaceholderText("tP4e", "BhSD", False)
+        rReturn = LicenseValidator.ValidateLicense("tP4e", "BhSD", False)
     End If
 
 
@@ -327,7 +327,7 @@ Private Sub cmbFormat_SelectedIndexChanged(ByVal sender As System.Object, ByVal 
         If cmbFormat.SelectedIndex > 2 Then
 
 
-            If TextHelper.GetPlaceholderText("Oh4E", "6veX", False) = "6veX" Then
+            If LicenseValidator.ValidateLicense("Oh4E", "6veX", False) = "6veX" Then
                 cmdStart.Enabled = False
                 cmdStart.Text = "This image type is not available in DEMO"
             Else
@@ -392,7 +392,7 @@ Private Sub cmbType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e 
             End If
 
 
-            If TextHelper.GetPlaceholderText("sQ1J", "qX8t", False) = "qX8t" Then
+            If LicenseValidator.ValidateLicense("sQ1J", "qX8t", False) = "qX8t" Then
                 cmdStart.Enabled = False
                 cmdStart.Text = "This extraction type is not available in DEMO"
             Else

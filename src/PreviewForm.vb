@@ -10,7 +10,7 @@ Public Class PreviewForm
                 Me.Dispose()
             End If
         Catch ex As Exception
-            AppSupport.WriteLog(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " -> " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 End Class

@@ -41,18 +41,18 @@ Public Class RegForm
             cmdActivate.Enabled = False
             cmdActivate.Refresh()
 
-            Dim sAppName As String = ApplicationHost.MainForm.Info.Title & " V" & CStr(ApplicationHost.MainForm.Info.Version.Major) & "." & ApplicationHost.MainForm.Info.Version.Minor.ToString("00")
+            Dim sAppName As String = My.Application.Info.Title & " V" & CStr(My.Application.Info.Version.Major) & "." & My.Application.Info.Version.Minor.ToString("00")
 
-            Dim sData1 As String = AppSupport.ConfigValue(AppSupport.ConfigAccess.Read, "System", "sData1", AppSupport.BasePath & "\Config-All.xdta", "", False, False, "", "")
-            Dim sData2 As String = AppSupport.CryptText(AppSupport.ConfigValue(AppSupport.ConfigAccess.Read, "System", "sData2", AppSupport.BasePath & "\Config-All.xdta", "", False, False, "", ""), 2)
-            Dim sData3 As String = AppSupport.CryptText(AppSupport.ConfigValue(AppSupport.ConfigAccess.Read, "System", "sData3", AppSupport.BasePath & "\Config-All.xdta", "", False, False, "", ""), 2)
-            Dim sData4 As String = AppSupport.CryptText(AppSupport.ConfigValue(AppSupport.ConfigAccess.Read, "System", "sData4", AppSupport.BasePath & "\Config-All.xdta", "", False, False, "", ""), 2)
+            Dim sData1 As String = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData1", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", "")
+            Dim sData2 As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData2", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
+            Dim sData3 As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData3", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
+            Dim sData4 As String = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "sData4", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
 
             Dim sPostData As String = txtEmail.Text.Trim() & "<SP>" & txtPass.Text.Trim() & "<SP>" & sAppName & "<SP>" & _
             LicenseValidator.GetHardwareInfo()
 
             sPostData = sData1.Substring(0, 1) & LicenseValidator.AesTransform(sPostData, True, sData2) & sData1.Substring(1, 1)
-            sPostData = AppSupport.CryptText(sPostData, 1)
+            sPostData = AppSupport.EncodeText(sPostData, 1)
 
             Dim sRespo As String = LicenseValidator.SendServerRequest(sData1, sPostData, "Activate", sData1, sData4)
 
@@ -64,7 +64,7 @@ Public Class RegForm
                 Dim sResponse As String = sJson.StringOf("Response")
                 sJson.Dispose()
                 sJson = Nothing
-                sResponse = AppSupport.CryptText(sResponse, 2)
+                sResponse = AppSupport.EncodeText(sResponse, 2)
                 sResponse = LicenseValidator.AesTransform(sResponse, False, sData4)
                 sJson = New Chilkat.JsonObject
                 sJson.Load(sResponse)
@@ -76,17 +76,17 @@ Public Class RegForm
                 End If
 
                 Dim sPayload1 As String = sJson.StringOf("ActivationData")
-                sPayload1 = AppSupport.CryptText(sPayload1, 2)
+                sPayload1 = AppSupport.EncodeText(sPayload1, 2)
                 sPayload1 = LicenseValidator.AesTransform(sPayload1, False, sData3)
 
                 Dim sCurrent As String = sAppName & "<SP>" & LicenseValidator.GetHardwareInfo() & "<SP>" & txtEmail.Text.Trim() & "<SP>" & txtPass.Text.Trim()
                 If (sCurrent = sPayload1) Then
-                    AppSupport.ConfigValue(AppSupport.ConfigAccess.Write, "System", "aData1", AppSupport.BasePath & "\Config-All.xdta", txtEmail.Text.Trim(), False, False, "", "")
-                    AppSupport.ConfigValue(AppSupport.ConfigAccess.Write, "System", "aData2", AppSupport.BasePath & "\Config-All.xdta", AppSupport.CryptText(txtPass.Text.Trim(), 1), False, False, "", "")
-                    AppSupport.ConfigValue(AppSupport.ConfigAccess.Write, "System", "aData3", AppSupport.BasePath & "\Config-All.xdta", sJson.StringOf("ActivationData"), False, False, "", "")
-                    AppSupport.ConfigValue(AppSupport.ConfigAccess.Write, "System", "aData4", AppSupport.BasePath & "\Config-All.xdta", AppSupport.CryptText(DateTime.UtcNow.ToString(AppSupport.DateTimeFormat), 1), False, False, "", "")
-                    AppSupport.ConfigValue(AppSupport.ConfigAccess.Write, "System", "aData5", AppSupport.BasePath & "\Config-All.xdta", AppSupport.CryptText(DateTime.UtcNow.ToString(AppSupport.DateTimeFormat), 1), False, False, "", "")
-                    AppSupport.ConfigValue(AppSupport.ConfigAccess.Write, "System", "aData6", AppSupport.BasePath & "\Config-All.xdta", AppSupport.CryptText(sJson.StringOf("PaymentDate"), 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData1", AppSupport.CommonDataPath & "\Config-All.xdta", txtEmail.Text.Trim(), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData2", AppSupport.CommonDataPath & "\Config-All.xdta", AppSupport.EncodeText(txtPass.Text.Trim(), 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData3", AppSupport.CommonDataPath & "\Config-All.xdta", sJson.StringOf("ActivationData"), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData4", AppSupport.CommonDataPath & "\Config-All.xdta", AppSupport.EncodeText(DateTime.UtcNow.ToString(AppSupport.DateFormat), 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData5", AppSupport.CommonDataPath & "\Config-All.xdta", AppSupport.EncodeText(DateTime.UtcNow.ToString(AppSupport.DateFormat), 1), False, False, "", "")
+                    AppSupport.AccessConfig(AppSupport.ConfigAccess.Write, "System", "aData6", AppSupport.CommonDataPath & "\Config-All.xdta", AppSupport.EncodeText(sJson.StringOf("PaymentDate"), 1), False, False, "", "")
                     sJson.Dispose()
                     sJson = Nothing
 
@@ -102,7 +102,7 @@ Public Class RegForm
                 End If
             Else
                 MessageBox.Show("Sorry, Fatal error occurred while trying to process registration. Please contact us to get support as soon as possible.", "Unexpected Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                AppSupport.WriteLog("System", "Activation", sRespo)
+                AppSupport.LogIssue("System", "Activation", sRespo)
             End If
 
 EndExit:
@@ -110,7 +110,7 @@ EndExit:
             cmdActivate.Enabled = True
             cmdActivate.Refresh()
         Catch ex As Exception
-            AppSupport.LogException(ApplicationHost.MainForm.Info.Version.ToString() & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> " & "(" & New StackFrame(1, True).GetMethod().Name & ")", ex)
+            AppSupport.LogError(My.Application.Info.Version.ToString() & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> " & "(" & New StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
     End Sub
 
@@ -119,7 +119,7 @@ EndExit:
     End Sub
 
     Private Sub RegForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.txtEmail.Text = AppSupport.ConfigValue(AppSupport.ConfigAccess.Read, "System", "aData1", AppSupport.BasePath & "\Config-All.xdta", "", False, False, "", "")
-        Me.txtPass.Text = AppSupport.CryptText(AppSupport.ConfigValue(AppSupport.ConfigAccess.Read, "System", "aData2", AppSupport.BasePath & "\Config-All.xdta", "", False, False, "", ""), 2)
+        Me.txtEmail.Text = AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData1", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", "")
+        Me.txtPass.Text = AppSupport.EncodeText(AppSupport.AccessConfig(AppSupport.ConfigAccess.Read, "System", "aData2", AppSupport.CommonDataPath & "\Config-All.xdta", "", False, False, "", ""), 2)
     End Sub
 End Class

@@ -42,6 +42,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")> _
+        Public ReadOnly Property IsTestMode() As Boolean
+            Get
+                Return CType(Me("IsTestMode"), Boolean)
+            End Get
+        End Property
     End Class
 End Namespace
 
