@@ -1,0 +1,71 @@
+Imports System.Reflection
+
+''' <summary>
+''' Answers the program's modal dialogs the way a user would, in the order given, and records each
+''' one as "caption|text". A dialog with no answer left gets OK, so no test waits on a dialog.
+''' </summary>
+Friend Class Dialogs
+    Implements IDisposable
+
+    Public ReadOnly Seen As New List(Of String)
+    Private ReadOnly _answers As New Queue(Of KeyValuePair(Of DialogResult, String))
+    Private ReadOnly _timer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        AddHandler _timer.Tick, AddressOf AnswerOpenDialogs
+        _timer.Start()
+    End Sub
+
+    ''' <summary>Queues an answer; typed is entered into an input dialog first.</summary>
+    Public Function Answer(ByVal result As DialogResult, Optional ByVal typed As String = Nothing) As Dialogs
+        _answers.Enqueue(New KeyValuePair(Of DialogResult, String)(result, typed))
+        Return Me
+    End Function
+
+    Public Function Last() As String
+        Return If(Seen.Count = 0, "", Seen(Seen.Count - 1))
+    End Function
+
+    Private Sub AnswerOpenDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+            Dim answer As New KeyValuePair(Of DialogResult, String)(DialogResult.OK, Nothing)
+            If _answers.Count > 0 Then answer = _answers.Dequeue()
+            Dim input As CustomFormInput = TryCast(dialog, CustomFormInput)
+            If input IsNot Nothing Then
+                Seen.Add(dialog.Text & "|" & input.lblPrompt.Text & "|" & input.txtInput.PasswordChar)
+                If answer.Value IsNot Nothing Then input.txtInput.Text = answer.Value
+            ElseIf TypeOf dialog Is CustomFormMSG Then
+                Seen.Add(dialog.Text & "|" & DirectCast(dialog, CustomFormMSG).lblMessage.Text)
+            Else
+                Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Seen.Add(dialog.Text & "|" & If(text Is Nothing, "", CStr(text.GetValue(dialog))))
+            End If
+            dialog.DialogResult = answer.Key
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+End Class
+
+''' <summary>The program as its start and installer set it up, and its private steps.</summary>
+Friend Module Program
+    Public ReadOnly CommonData As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Velnevex Computer", "S-Ultra PDF Extractor")
+    Public ReadOnly BinFolder As String = Path.GetDirectoryName(GetType(Program).Assembly.Location)
+
+    ''' <summary>Installs Config-All.xdta as the installer would, then shows the main window.</summary>
+    Public Function OpenMainForm() As MainForm
+        Directory.CreateDirectory(CommonData)
+        If Not File.Exists(Path.Combine(CommonData, "Config-All.xdta")) Then
+            File.Copy(Path.Combine(BinFolder, "Config-All.xdta"), Path.Combine(CommonData, "Config-All.xdta"))
+        End If
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+End Module
