@@ -230,7 +230,7 @@ Private Sub chkOutput_CheckedChanged(ByVal sender As System.Object, ByVal e As S
                 cmdOutput.Enabled = False
                 txtOutput.Enabled = False
 
-                rptPath = txtSPDF.Tag.ToString.Substring(0, txtSPDF.Tag.ToString.LastIndexOf("\") + 1)
+                rptPath = txtSPDF.Tag.ToString.Substring(0, txtSPDF.Tag.ToString.LastIndexOf(Path.DirectorySeparatorChar) + 1)
 
                 ShowPathInTextBox(rptPath, txtOutput, True)
 
@@ -592,7 +592,7 @@ Step_1:
             If txtSPDF.Tag IsNot Nothing Then
 
                 cmdOutput.Enabled = False
-                ShowPathInTextBox(txtSPDF.Tag.ToString.Substring(0, txtSPDF.Tag.ToString.LastIndexOf("\") + 1), txtOutput, True)
+                ShowPathInTextBox(txtSPDF.Tag.ToString.Substring(0, txtSPDF.Tag.ToString.LastIndexOf(Path.DirectorySeparatorChar) + 1), txtOutput, True)
 
             Else
                 cmdOutput.Enabled = True

@@ -65,6 +65,12 @@ Friend Module Program
         Return form
     End Function
 
+    ''' <summary>Drops the file on the source box, as a user drags it there.</summary>
+    Public Sub Drop(ByVal form As MainForm, ByVal fileName As String)
+        Dim data As New DataObject(DataFormats.FileDrop, New String() {fileName})
+        CallPrivate(form, "HandleFileDrop", form.txtSPDF, New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+    End Sub
+
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
