@@ -71,6 +71,27 @@ Friend Module Program
         CallPrivate(form, "HandleFileDrop", form.txtSPDF, New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
     End Sub
 
+    ''' <summary>
+    ''' Runs the chosen extraction as cmdStart_Click does past its checks: a library instance, the
+    ''' source loaded (types 1-4) with the password given when it was opened, then the extraction.
+    ''' </summary>
+    Public Sub Extract(ByVal form As MainForm, ByVal outputFolder As String)
+        Dim password As String = CStr(GetType(MainForm).GetField("_outputPath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form))
+        Dim library As New QPL_v1711.Library("")
+        library.UnlockKey("")
+        Dim type As Integer = form.cmbType.SelectedIndex
+        If type <> 0 Then
+            Assert.Equal(1, library.LoadFromFile(form.txtSPDF.Tag.ToString(), password))
+            If library.EncryptionStatus() <> 0 Then library.Decrypt()
+        End If
+        Dim name As String = {"ExtractPages", "ExtractPagesToText", "ExtractPagesAsImages", "ExtractEmbeddedImages", "ExportAttachments"}(type)
+        If type = 0 Then
+            CallPrivate(form, name, library, password, outputFolder)
+        Else
+            CallPrivate(form, name, library, outputFolder)
+        End If
+    End Sub
+
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
