@@ -376,9 +376,8 @@ Partial Public Class MainForm
 #Region "Show Image"
 
             Dim PrevForm As New PreviewForm
-            ' The loader draws a copy and disposes the image from Image.FromFile, which
-            ' releases its lock on the file. That lets the next line delete the file while the
-            ' preview still shows the copy.
+            ' The loader reads the file into memory and draws a copy, so the next line can
+            ' delete the file while the preview still shows the copy.
             LoadImageIntoPictureBox(PrevForm.picPDF, AppSupport.TempFolder & "\Render.bmp", False, False)
             File.Delete(AppSupport.TempFolder & "\Render.bmp")
             PrevForm.ShowDialog()
@@ -407,7 +406,7 @@ Partial Public Class MainForm
         Try
 
             ' Declare the original and new image.
-            Dim imgPhoto As Image = Image.FromFile(imagePath)
+            Dim imgPhoto As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(imagePath)))
             Dim newImage As Bitmap
 
             ' Declare variables for the original

@@ -456,11 +456,11 @@ Partial Public Class MainForm
 
                     Dim converter As New System.Diagnostics.Process()
 
-                    converter.StartInfo.FileName = _appBasePath & "\Velnevex Computer\System\SI.dll"
+                    converter.StartInfo.FileName = (_appBasePath & "\Velnevex Computer\System\SI.dll").Replace("\"c, Path.DirectorySeparatorChar)
                     ' /ini points at the temp folder holding the settings written above.
                     ' demoOptions and dpiOption each begin with a space, so they join the argument
                     ' string as is.
-                    converter.StartInfo.Arguments = System.Convert.ToChar(34) & AppSupport.TempFolder & "\Raw.bmp" & System.Convert.ToChar(34) & " /ini=" & System.Convert.ToChar(34) & AppSupport.TempFolder & "\" & System.Convert.ToChar(34) & demoOptions & dpiOption & " /silent /convert=" & System.Convert.ToChar(34) & imageFile & System.Convert.ToChar(34)
+                    converter.StartInfo.Arguments = System.Convert.ToChar(34) & AppSupport.TempFolder & "\Raw.bmp" & System.Convert.ToChar(34) & " /ini=" & System.Convert.ToChar(34) & AppSupport.TempFolder & Path.DirectorySeparatorChar & System.Convert.ToChar(34) & demoOptions & dpiOption & " /silent /convert=" & System.Convert.ToChar(34) & imageFile & System.Convert.ToChar(34)
                     converter.StartInfo.ErrorDialog = False
                     converter.StartInfo.UseShellExecute = False
                     converter.StartInfo.CreateNoWindow = True

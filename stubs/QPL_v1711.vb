@@ -99,9 +99,7 @@ Namespace QPL_v1711
                     Case 2
                         Dim png As Byte() = Nothing
                         _image.TryGetPng(png)
-                        Using bitmap As New System.Drawing.Bitmap(New MemoryStream(png))
-                            bitmap.Save(fileName, System.Drawing.Imaging.ImageFormat.Bmp)
-                        End Using
+                        SaveAsBmp(png, fileName)
                     Case Else
                         Return 0
                 End Select
@@ -110,6 +108,14 @@ Namespace QPL_v1711
                 Return 0
             End Try
         End Function
+
+        ''' <summary>Writes the image as BMP through the managed file API, which takes the callers' Windows paths.</summary>
+        Private Shared Sub SaveAsBmp(ByVal image As Byte(), ByVal fileName As String)
+            Using bitmap As New System.Drawing.Bitmap(New MemoryStream(image)), output As New MemoryStream()
+                bitmap.Save(output, System.Drawing.Imaging.ImageFormat.Bmp)
+                File.WriteAllBytes(fileName, output.ToArray())
+            End Using
+        End Sub
 
         Private Function EmbeddedFiles() As IReadOnlyList(Of EmbeddedFile)
             Dim files As IReadOnlyList(Of EmbeddedFile) = Nothing
@@ -260,9 +266,7 @@ Namespace QPL_v1711
                         Return 0
                     End If
                 End Using
-                Using bitmap As New System.Drawing.Bitmap(New MemoryStream(File.ReadAllBytes(work & ".png")))
-                    bitmap.Save(fileName, System.Drawing.Imaging.ImageFormat.Bmp)
-                End Using
+                SaveAsBmp(File.ReadAllBytes(work & ".png"), fileName)
                 Return 1
             Catch
                 Return 0

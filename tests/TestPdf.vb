@@ -2,32 +2,38 @@ Imports System.Text
 
 ''' <summary>
 ''' Builds small PDFs for the tests: pages of text, and optionally a JPEG and an unfiltered RGB image
-''' on page 1, an attachment, and a user password (added through PDFsharp).
+''' on page 2 (page 1 of a one-page PDF), attachments (each holding "content of <name>"), and a user password (added through PDFsharp).
 ''' </summary>
 Friend Module TestPdf
     Public ReadOnly Latin1 As Encoding = Encoding.GetEncoding(28591)
 
-    Public Function Make(ByVal fileName As String, ByVal pageTexts As String(), Optional ByVal jpeg As Byte() = Nothing, Optional ByVal withRawImage As Boolean = False, Optional ByVal attachmentName As String = Nothing, Optional ByVal attachment As Byte() = Nothing, Optional ByVal password As String = Nothing) As String
-        ' Objects 1 catalog, 2 pages, 3 font, 4 JPEG, 5 raw image, 6 file spec, 7 file; then page and content pairs.
+    Public Function Make(ByVal fileName As String, ByVal pageTexts As String(), Optional ByVal jpeg As Byte() = Nothing, Optional ByVal withRawImage As Boolean = False, Optional ByVal attachmentNames As String() = Nothing, Optional ByVal password As String = Nothing) As String
+        ' Objects 1 catalog, 2 pages, 3 font, 4 JPEG, 5 raw image; then page and content pairs; then file spec and file pairs.
         Dim objects As New List(Of Byte())
-        Dim names As String = If(attachmentName Is Nothing, "", " /Names << /EmbeddedFiles << /Names [(" & attachmentName & ") 6 0 R] >> >>")
+        Dim attachments As String() = If(attachmentNames, New String() {})
+        Dim firstAttachment As Integer = 6 + 2 * pageTexts.Length
+        Dim names As String = " /Names << /EmbeddedFiles << /Names [" & String.Join(" ", attachments.Select(Function(name, j) "(f" & j & ") " & (firstAttachment + 2 * j) & " 0 R")) & "] >> >>"
         objects.Add(Latin1.GetBytes("<< /Type /Catalog /Pages 2 0 R" & names & " >>"))
-        objects.Add(Latin1.GetBytes("<< /Type /Pages /Count " & pageTexts.Length & " /Kids [" & String.Join(" ", Enumerable.Range(0, pageTexts.Length).Select(Function(i) (8 + 2 * i) & " 0 R")) & "] >>"))
+        objects.Add(Latin1.GetBytes("<< /Type /Pages /Count " & pageTexts.Length & " /Kids [" & String.Join(" ", Enumerable.Range(0, pageTexts.Length).Select(Function(i) (6 + 2 * i) & " 0 R")) & "] >>"))
         objects.Add(Latin1.GetBytes("<< /Type /Font /Subtype /Type1 /BaseFont /Helvetica >>"))
         Dim jpegImage As Byte() = If(jpeg, New Byte() {})
         objects.Add(StreamObject("/Type /XObject /Subtype /Image /Width " & JpegSize(jpegImage).Width & " /Height " & JpegSize(jpegImage).Height & " /ColorSpace /DeviceRGB /BitsPerComponent 8 /Filter /DCTDecode", jpegImage))
         objects.Add(StreamObject("/Type /XObject /Subtype /Image /Width 2 /Height 2 /ColorSpace /DeviceRGB /BitsPerComponent 8", New Byte() {255, 0, 0, 0, 255, 0, 0, 0, 255, 255, 255, 255}))
-        objects.Add(Latin1.GetBytes("<< /Type /Filespec /F (" & attachmentName & ") /UF (" & attachmentName & ") /EF << /F 7 0 R >> >>"))
-        objects.Add(StreamObject("/Type /EmbeddedFile", If(attachment, New Byte() {})))
         For i As Integer = 0 To pageTexts.Length - 1
             Dim draw As String = "BT /F1 12 Tf 72 720 Td 14 TL " & String.Join(" ", pageTexts(i).Split(ControlChars.Lf).Select(Function(line) "(" & line & ") '")) & " ET"
             Dim xObjects As String = ""
-            If i = 0 AndAlso (jpeg IsNot Nothing OrElse withRawImage) Then
+            If i = Math.Min(1, pageTexts.Length - 1) AndAlso (jpeg IsNot Nothing OrElse withRawImage) Then
                 xObjects = " /XObject <<" & If(jpeg IsNot Nothing, " /Im1 4 0 R", "") & If(withRawImage, " /Im2 5 0 R", "") & " >>"
                 draw &= If(jpeg IsNot Nothing, " q 100 0 0 100 72 500 cm /Im1 Do Q", "") & If(withRawImage, " q 50 0 0 50 300 500 cm /Im2 Do Q", "")
             End If
-            objects.Add(Latin1.GetBytes("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 612 792] /Resources << /Font << /F1 3 0 R >>" & xObjects & " >> /Contents " & (9 + 2 * i) & " 0 R >>"))
+            objects.Add(Latin1.GetBytes("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 612 792] /Resources << /Font << /F1 3 0 R >>" & xObjects & " >> /Contents " & (7 + 2 * i) & " 0 R >>"))
             objects.Add(StreamObject("", Latin1.GetBytes(draw)))
+        Next
+
+        For j As Integer = 0 To attachments.Length - 1
+            Dim name As String = attachments(j).Replace("\", "\\")
+            objects.Add(Latin1.GetBytes("<< /Type /Filespec /F (" & name & ") /UF (" & name & ") /EF << /F " & (firstAttachment + 2 * j + 1) & " 0 R >> >>"))
+            objects.Add(StreamObject("/Type /EmbeddedFile", Latin1.GetBytes("content of " & attachments(j))))
         Next
 
         Using output As New MemoryStream()

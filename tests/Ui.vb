@@ -34,6 +34,9 @@ Friend Class Dialogs
             If input IsNot Nothing Then
                 Seen.Add(dialog.Text & "|" & input.lblPrompt.Text & "|" & input.txtInput.PasswordChar)
                 If answer.Value IsNot Nothing Then input.txtInput.Text = answer.Value
+            ElseIf TypeOf dialog Is PreviewForm Then
+                Dim shown As Drawing.Image = DirectCast(dialog, PreviewForm).picPDF.Image
+                Seen.Add(dialog.Text & "|" & If(shown Is Nothing, "no image", shown.Width & "x" & shown.Height))
             ElseIf TypeOf dialog Is CustomFormMSG Then
                 Seen.Add(dialog.Text & "|" & DirectCast(dialog, CustomFormMSG).lblMessage.Text)
             Else
@@ -54,8 +57,16 @@ Friend Module Program
     Public ReadOnly CommonData As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Velnevex Computer", "S-Ultra PDF Extractor")
     Public ReadOnly BinFolder As String = Path.GetDirectoryName(GetType(Program).Assembly.Location)
 
-    ''' <summary>Installs Config-All.xdta as the installer would, then shows the main window.</summary>
+    ''' <summary>
+    ''' Installs what the installer would (Config-All.xdta when absent, the image converter and its
+    ''' settings under Common Files), then shows the main window.
+    ''' </summary>
     Public Function OpenMainForm() As MainForm
+        Dim converterFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles) & "/Velnevex Computer/System"
+        Directory.CreateDirectory(converterFolder)
+        For Each installed As String In {"SI.dll", "i_view32.ini"}
+            File.Copy(Path.Combine(BinFolder, installed), Path.Combine(converterFolder, installed), True)
+        Next
         Directory.CreateDirectory(CommonData)
         If Not File.Exists(Path.Combine(CommonData, "Config-All.xdta")) Then
             File.Copy(Path.Combine(BinFolder, "Config-All.xdta"), Path.Combine(CommonData, "Config-All.xdta"))
