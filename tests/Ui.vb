@@ -16,7 +16,7 @@ Friend Class Dialogs
         _timer.Start()
     End Sub
 
-    ''' <summary>Queues an answer; typed is entered into an input dialog first.</summary>
+    ''' <summary>Queues an answer; typed is entered into an input dialog first, or names the button to click.</summary>
     Public Function Answer(ByVal result As DialogResult, Optional ByVal typed As String = Nothing) As Dialogs
         _answers.Enqueue(New KeyValuePair(Of DialogResult, String)(result, typed))
         Return Me
@@ -39,6 +39,10 @@ Friend Class Dialogs
                 Seen.Add(dialog.Text & "|" & If(shown Is Nothing, "no image", shown.Width & "x" & shown.Height))
             ElseIf TypeOf dialog Is CustomFormMSG Then
                 Seen.Add(dialog.Text & "|" & DirectCast(dialog, CustomFormMSG).lblMessage.Text)
+                If answer.Value IsNot Nothing Then
+                    dialog.Controls.OfType(Of Button)().Single(Function(b) b.Text = answer.Value).PerformClick()
+                    Continue For
+                End If
             Else
                 Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Seen.Add(dialog.Text & "|" & If(text Is Nothing, "", CStr(text.GetValue(dialog))))
@@ -102,6 +106,11 @@ Friend Module Program
             CallPrivate(form, name, library, outputFolder)
         End If
     End Sub
+
+    Public Function LogText() As String
+        Dim log As String = AppSupport.UserDataPath & "\Log.txt"
+        Return If(File.Exists(log), File.ReadAllText(log), "")
+    End Function
 
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
