@@ -1,21 +1,11 @@
 Imports UglyToad.PdfPig
 
 Public Class ExtractPagesAndTextTests
-    Private Shared Function Open(ByVal dialogs As Dialogs, ByVal pdf As String, ByVal output As String, ByVal checkedPages As Integer()) As MainForm
-        Dim form As MainForm = OpenMainForm()
-        Drop(form, pdf)
-        form.txtOutput.Tag = output
-        For Each page As Integer In checkedPages
-            form.lstCPages.SetItemChecked(page - 1, True)
-        Next
-        Return form
-    End Function
-
     <Fact>
     Public Sub PagesAreSavedSeparatelyAndCombinedWithInformationAndTheDemoWatermarkAndLink()
         Dim output As String = NewFolder()
         Dim pdf As String = TestPdf.Make(NewFolder() & "book.pdf", {"first page", "second page", "third page"})
-        Using dialogs As New Dialogs(), form As MainForm = Open(dialogs, pdf, output, {1, 3})
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, output, 1, 3)
             Extract(form, output)
             Assert.Equal("Demo Restriction Applied", dialogs.Last().Split("|"c)(0))
             form.OptPage2.Checked = True
@@ -41,7 +31,7 @@ Public Class ExtractPagesAndTextTests
     Public Sub TextIsSavedSeparatelyAndCombinedWithTheDemoRules()
         Dim output As String = NewFolder()
         Dim pdf As String = TestPdf.Make(NewFolder() & "notes.pdf", {"alpha text", "beta text", New String("x"c, 501), "delta", " "})
-        Using dialogs As New Dialogs(), form As MainForm = Open(dialogs, pdf, output, {2, 4})
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, output, 2, 4)
             form.cmbType.SelectedIndex = 1
             Extract(form, output)
             Assert.StartsWith("No Page to Extract|", dialogs.Last())
@@ -72,7 +62,7 @@ Public Class ExtractPagesAndTextTests
     Public Sub CsvReportsAreCreatedWithTheirHeaderAndAppendedTo()
         Dim output As String = NewFolder()
         Dim pdf As String = TestPdf.Make(NewFolder() & "log, ""one"".pdf", {"a", "b"})
-        Using dialogs As New Dialogs(), form As MainForm = Open(dialogs, pdf, output, {1, 2})
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, output, 1, 2)
             form._csvLogCheckBox.Checked = True
             Extract(form, output)
             Extract(form, output)

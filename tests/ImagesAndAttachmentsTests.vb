@@ -1,13 +1,6 @@
 Imports System.Drawing
 
 Public Class ImagesAndAttachmentsTests
-    Private Shared Function Open(ByVal pdf As String, ByVal output As String) As MainForm
-        Dim form As MainForm = OpenMainForm()
-        Drop(form, pdf)
-        form.txtOutput.Tag = output
-        Return form
-    End Function
-
     Private Shared Function Load(ByVal fileName As String) As Bitmap
         Return New Bitmap(New MemoryStream(File.ReadAllBytes(fileName)))
     End Function
@@ -17,7 +10,7 @@ Public Class ImagesAndAttachmentsTests
         Dim pdf As String = TestPdf.Make(NewFolder() & "pics.pdf", {"one", "two", "three"}, MakeJpeg(40, 30))
         For Each format As String In {"bmp", "jpg", "gif"}
             Dim output As String = NewFolder()
-            Using dialogs As New Dialogs(), form As MainForm = Open(pdf, output)
+            Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, output)
                 form.cmbType.SelectedIndex = 2
                 form.cmbFormat.SelectedItem = format.ToUpper()
                 form.DpiTextBox.Text = "36"
@@ -41,7 +34,7 @@ Public Class ImagesAndAttachmentsTests
     <Fact>
     Public Sub JpegQualityPngCompressionAndTiffCompressionReachTheConverter()
         Dim pdf As String = TestPdf.Make(NewFolder() & "set.pdf", {"one", "two"}, MakeJpeg(40, 30))
-        Using dialogs As New Dialogs(), form As MainForm = Open(pdf, "")
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, "")
             form.cmbType.SelectedIndex = 2
             form.lstCPages.SetItemChecked(1, True)
             ' Each case: format, then the setting giving the smaller file, then the larger one.
@@ -65,7 +58,7 @@ Public Class ImagesAndAttachmentsTests
         Dim output As String = NewFolder()
         Dim jpeg As Byte() = MakeJpeg(40, 30)
         Dim pdf As String = TestPdf.Make(NewFolder() & "imgs.pdf", {"one"}, jpeg, True)
-        Using dialogs As New Dialogs(), form As MainForm = Open(pdf, output)
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, output)
             form.cmbType.SelectedIndex = 3
             form.clbImage.SelectedIndex = 0
             form.cmdPreview.PerformClick()
@@ -87,7 +80,7 @@ Public Class ImagesAndAttachmentsTests
         Dim output As String = NewFolder()
         Dim names As String() = {"docs/sub/report.txt", "..", "C:\dir\data.bin", "plain.txt"}
         Dim pdf As String = TestPdf.Make(NewFolder() & "att.pdf", {"one"}, attachmentNames:=names)
-        Using dialogs As New Dialogs(), form As MainForm = Open(pdf, output)
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, output)
             form.cmbType.SelectedIndex = 4
             form.cmdASellAll.PerformClick()
             form.clbAttachment.SetItemChecked(3, False)
@@ -102,7 +95,7 @@ Public Class ImagesAndAttachmentsTests
     Public Sub DemoGatesAndEmptyListsTurnTypesAndFormatsAway()
         Dim full As String = TestPdf.Make(NewFolder() & "full.pdf", {"one"}, MakeJpeg(8, 8), attachmentNames:={"a.txt"})
         Dim bare As String = TestPdf.Make(NewFolder() & "bare.pdf", {"one"})
-        Using dialogs As New Dialogs(), form As MainForm = Open(full, "")
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(full, "")
             For Each type As Integer In {3, 4}
                 form.cmbType.SelectedIndex = type
                 Assert.False(form.cmdStart.Enabled)

@@ -5,7 +5,7 @@ Imports System.Text
 ''' on page 2 (page 1 of a one-page PDF), attachments (each holding "content of <name>"), and a user password (added through PDFsharp).
 ''' </summary>
 Friend Module TestPdf
-    Public ReadOnly Latin1 As Encoding = Encoding.GetEncoding(28591)
+    Private ReadOnly Latin1 As Encoding = Encoding.GetEncoding(28591)
 
     Public Function Make(ByVal fileName As String, ByVal pageTexts As String(), Optional ByVal jpeg As Byte() = Nothing, Optional ByVal withRawImage As Boolean = False, Optional ByVal attachmentNames As String() = Nothing, Optional ByVal password As String = Nothing) As String
         ' Objects 1 catalog, 2 pages, 3 font, 4 JPEG, 5 raw image; then page and content pairs; then file spec and file pairs.

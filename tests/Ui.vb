@@ -80,6 +80,17 @@ Friend Module Program
         Return form
     End Function
 
+    ''' <summary>The main window with the PDF dropped on it, the output folder chosen and the pages checked.</summary>
+    Public Function OpenMainForm(ByVal pdf As String, ByVal output As String, ParamArray checkedPages As Integer()) As MainForm
+        Dim form As MainForm = OpenMainForm()
+        Drop(form, pdf)
+        form.txtOutput.Tag = output
+        For Each page As Integer In checkedPages
+            form.lstCPages.SetItemChecked(page - 1, True)
+        Next
+        Return form
+    End Function
+
     ''' <summary>Drops the file on the source box, as a user drags it there.</summary>
     Public Sub Drop(ByVal form As MainForm, ByVal fileName As String)
         Dim data As New DataObject(DataFormats.FileDrop, New String() {fileName})
