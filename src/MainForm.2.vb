@@ -328,7 +328,7 @@ Partial Public Class MainForm
     Private Sub ShowPreview(ByVal imageIndex As Integer)
         Try
 
-            ' The button stays disabled until the preview dialog is closed.
+            ' The button stays disabled until the preview dialog is closed or an error ends the preview.
             cmdPreview.Enabled = False
             cmdPreview.Text = "Working..."
 
@@ -393,6 +393,8 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
+            cmdPreview.Enabled = True
+            cmdPreview.Text = "&Preview Selected"
             AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 
@@ -594,7 +596,7 @@ Partial Public Class MainForm
                 Exit Sub
             End If
 
-            ' The start button is disabled for the run and restored on each normal exit.
+            ' The start button is disabled for the run and restored when it ends, on an error too.
             cmdStart.Enabled = False
             cmdStart.Text = "Working..."
 
@@ -673,6 +675,8 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
+            cmdStart.Enabled = True
+            cmdStart.Text = "Start &Extraction"
             AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod().Name & " -> (" & New System.Diagnostics.StackFrame(1, True).GetMethod().Name & ")", ex)
         End Try
 

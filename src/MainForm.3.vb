@@ -421,7 +421,8 @@ Partial Public Class MainForm
 
                     Dim imageFile As String = outputFolder & baseName & "_Page " & pageNumber & "." & Me.cmbFormat.Items(Me.cmbFormat.SelectedIndex).ToString.ToLower
                     ' When the target path contains Unicode, the converter writes to an ASCII
-                    ' temporary name and the file is moved to the real path afterwards.
+                    ' temporary name and the file is moved to the real path afterwards,
+                    ' replacing an earlier file there as the converter itself would.
                     If AppSupport.ContainsUnicode(imageFile) Then
                         isUnicodePath = True
                         originalPath = imageFile
@@ -477,6 +478,7 @@ Partial Public Class MainForm
                     File.Delete(AppSupport.TempFolder & "\Raw.bmp")
 
                     If isUnicodePath = True Then
+                        File.Delete(originalPath)
                         File.Move(imageFile, originalPath)
                     End If
 

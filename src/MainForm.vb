@@ -243,6 +243,7 @@ Private Sub chkOutput_CheckedChanged(ByVal sender As System.Object, ByVal e As S
 
         Else
             cmdOutput.Enabled = True
+            txtOutput.Enabled = True
 
         End If
 
@@ -494,7 +495,7 @@ End Sub
         clbImage.Items.Clear()
         clbAttachment.Items.Clear()
 
-            E = New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Example Vendor\Support\SP.dll"))
+            E = New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
 
 
         E.UnlockKey("YOUR-LICENSE-KEY")
@@ -612,6 +613,8 @@ Step_1:
         cmbType.Enabled = True
            
             Catch x As Exception
+            SelectSourceButton.Enabled = True
+            SelectSourceButton.Text = "&Open"
             Call AppSupport.LogError(My.Application.Info.Version.ToString & " -> " & System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " -> " & System.Reflection.MethodBase.GetCurrentMethod.Name & " -> (" & New StackFrame(1, True).GetMethod.Name & ")", x)
 
         End Try

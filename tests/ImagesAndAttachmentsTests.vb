@@ -29,6 +29,19 @@ Public Class ImagesAndAttachmentsTests
                 End Using
             End Using
         Next
+
+        ' A Unicode output folder: the image is moved there from a temporary name, on a rerun over the earlier one.
+        Dim unicodeOutput As String = NewFolder() & "ü" & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(unicodeOutput)
+        Using dialogs As New Dialogs(), form As MainForm = OpenMainForm(pdf, unicodeOutput, 2)
+            form.cmbType.SelectedIndex = 2
+            form._csvLogCheckBox.Checked = True
+            Extract(form, unicodeOutput)
+            Extract(form, unicodeOutput)
+            Dim lines As String() = File.ReadAllLines(unicodeOutput & "PDF Pages To Image.csv")
+            Assert.Equal(3, lines.Length)
+            Assert.Contains(unicodeOutput & "pics_Page 2.bmp", lines(2))
+        End Using
     End Sub
 
     <Fact>
@@ -72,6 +85,12 @@ Public Class ImagesAndAttachmentsTests
                 Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb(), picture.GetPixel(0, 0).ToArgb())
                 Assert.Equal(Color.FromArgb(0, 0, 255).ToArgb(), picture.GetPixel(0, 1).ToArgb())
             End Using
+
+            ' The source moved away since it was opened: the preview fails, and its button comes back.
+            File.Move(pdf, pdf & ".away")
+            form.cmdPreview.PerformClick()
+            Assert.True(form.cmdPreview.Enabled)
+            Assert.Equal("&Preview Selected", form.cmdPreview.Text)
         End Using
     End Sub
 
