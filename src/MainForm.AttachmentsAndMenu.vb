@@ -167,7 +167,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub MenuItem_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NinthMenuItem.Click
+    Private Sub AboutMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
         Try
             ' My.Forms recreates a disposed default instance on its next access, so disposing it
             ' here does not break later About requests.
@@ -184,7 +184,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub MenuItem_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseMenuItemA.Click
+    Private Sub PurchaseMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseMenuItem.Click
         Try
             System.Diagnostics.Process.Start("https://www.bluefield.example/sign-in.php")
         Catch ex As Exception
@@ -192,7 +192,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub MenuItem_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TenthMenuItem.Click
+    Private Sub ExitMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
         Try
             Me.Close()
         Catch ex As Exception
@@ -200,7 +200,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub MenuItem_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FirstMenuItem.Click
+    Private Sub HelpMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenuItem.Click
         Try
             ' Opens Help.pdf with whatever program the shell uses for the file. If the file is
             ' missing, the exception is logged.
@@ -210,7 +210,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub MenuItem_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseMenuItemB.Click
+    Private Sub RegistrationMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegistrationMenuItem.Click
         Try
             Dim RegForm As New RegForm
             With RegForm
@@ -224,7 +224,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub MenuItem_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecondMenuItem.Click
+    Private Sub TutorialMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TutorialMenuItem.Click
         Try
 
             Dim strTemp As String = My.Application.Info.Title
@@ -240,7 +240,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub MenuItem_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FourthMenuItem.Click
+    Private Sub UpdatesMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdatesMenuItem.Click
         Try
             Dim strTemp As String = My.Application.Info.Title
             strTemp = strTemp.Replace(" ", "-")

@@ -67,20 +67,6 @@ Partial Public Class MainForm
     Friend WithEvents grpOPTNot As System.Windows.Forms.GroupBox
     Friend WithEvents lblNA As System.Windows.Forms.Label
     Friend WithEvents cmdStart As System.Windows.Forms.Button
-    Friend WithEvents _openFileDialog As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents _mainMenu As System.Windows.Forms.MainMenu
-    Friend WithEvents _helpToolsMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _helpMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _tutorialMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _separator1MenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _updateMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _separator2MenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _buyMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _registerMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _separator3MenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _aboutMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _exitMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents _folderBrowserDialog As System.Windows.Forms.FolderBrowserDialog
     Friend WithEvents picFB As System.Windows.Forms.PictureBox
     Friend WithEvents DpiTextBox As System.Windows.Forms.TextBox
     Friend WithEvents panJPG As System.Windows.Forms.Panel

@@ -64,17 +64,17 @@ Partial Class MainForm
         Me.cmdStart = New System.Windows.Forms.Button
         Me.PdfFileDialog = New System.Windows.Forms.OpenFileDialog
         Me.MenuBar = New System.Windows.Forms.MainMenu(Me._components)
-        Me.FileMenuItem = New System.Windows.Forms.MenuItem
-        Me.FirstMenuItem = New System.Windows.Forms.MenuItem
-        Me.SecondMenuItem = New System.Windows.Forms.MenuItem
-        Me.ThirdMenuItem = New System.Windows.Forms.MenuItem
-        Me.FourthMenuItem = New System.Windows.Forms.MenuItem
-        Me.FifthMenuItem = New System.Windows.Forms.MenuItem
-        Me.LicenseMenuItemA = New System.Windows.Forms.MenuItem
-        Me.LicenseMenuItemB = New System.Windows.Forms.MenuItem
-        Me.EighthMenuItem = New System.Windows.Forms.MenuItem
-        Me.NinthMenuItem = New System.Windows.Forms.MenuItem
-        Me.TenthMenuItem = New System.Windows.Forms.MenuItem
+        Me.HelpMenu = New System.Windows.Forms.MenuItem
+        Me.HelpMenuItem = New System.Windows.Forms.MenuItem
+        Me.TutorialMenuItem = New System.Windows.Forms.MenuItem
+        Me.Separator1MenuItem = New System.Windows.Forms.MenuItem
+        Me.UpdatesMenuItem = New System.Windows.Forms.MenuItem
+        Me.Separator2MenuItem = New System.Windows.Forms.MenuItem
+        Me.PurchaseMenuItem = New System.Windows.Forms.MenuItem
+        Me.RegistrationMenuItem = New System.Windows.Forms.MenuItem
+        Me.Separator3MenuItem = New System.Windows.Forms.MenuItem
+        Me.AboutMenuItem = New System.Windows.Forms.MenuItem
+        Me.ExitMenuItem = New System.Windows.Forms.MenuItem
         Me.OutputFolderDialog = New System.Windows.Forms.FolderBrowserDialog
         Me.picFB = New System.Windows.Forms.PictureBox
         Me.grpInput.SuspendLayout()
@@ -644,63 +644,63 @@ Partial Class MainForm
         '
         'MenuBar
         '
-        Me.MenuBar.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenuItem, Me.TenthMenuItem})
+        Me.MenuBar.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.HelpMenu, Me.ExitMenuItem})
         '
-        'FileMenuItem
+        'HelpMenu
         '
-        Me.FileMenuItem.Index = 0
-        Me.FileMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FirstMenuItem, Me.SecondMenuItem, Me.ThirdMenuItem, Me.FourthMenuItem, Me.FifthMenuItem, Me.LicenseMenuItemA, Me.LicenseMenuItemB, Me.EighthMenuItem, Me.NinthMenuItem})
-        Me.FileMenuItem.Text = "Help"
+        Me.HelpMenu.Index = 0
+        Me.HelpMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.HelpMenuItem, Me.TutorialMenuItem, Me.Separator1MenuItem, Me.UpdatesMenuItem, Me.Separator2MenuItem, Me.PurchaseMenuItem, Me.RegistrationMenuItem, Me.Separator3MenuItem, Me.AboutMenuItem})
+        Me.HelpMenu.Text = "Help"
         '
-        'FirstMenuItem
+        'HelpMenuItem
         '
-        Me.FirstMenuItem.Index = 0
-        Me.FirstMenuItem.Text = "Help"
+        Me.HelpMenuItem.Index = 0
+        Me.HelpMenuItem.Text = "Help"
         '
-        'SecondMenuItem
+        'TutorialMenuItem
         '
-        Me.SecondMenuItem.Index = 1
-        Me.SecondMenuItem.Text = "Online Video Tutorial"
+        Me.TutorialMenuItem.Index = 1
+        Me.TutorialMenuItem.Text = "Online Video Tutorial"
         '
-        'ThirdMenuItem
+        'Separator1MenuItem
         '
-        Me.ThirdMenuItem.Index = 2
-        Me.ThirdMenuItem.Text = "-"
+        Me.Separator1MenuItem.Index = 2
+        Me.Separator1MenuItem.Text = "-"
         '
-        'FourthMenuItem
+        'UpdatesMenuItem
         '
-        Me.FourthMenuItem.Index = 3
-        Me.FourthMenuItem.Text = "Check For Updates"
+        Me.UpdatesMenuItem.Index = 3
+        Me.UpdatesMenuItem.Text = "Check For Updates"
         '
-        'FifthMenuItem
+        'Separator2MenuItem
         '
-        Me.FifthMenuItem.Index = 4
-        Me.FifthMenuItem.Text = "-"
+        Me.Separator2MenuItem.Index = 4
+        Me.Separator2MenuItem.Text = "-"
         '
-        'LicenseMenuItemA
+        'PurchaseMenuItem
         '
-        Me.LicenseMenuItemA.Index = 5
-        Me.LicenseMenuItemA.Text = "Purchase Subscription"
+        Me.PurchaseMenuItem.Index = 5
+        Me.PurchaseMenuItem.Text = "Purchase Subscription"
         '
-        'LicenseMenuItemB
+        'RegistrationMenuItem
         '
-        Me.LicenseMenuItemB.Index = 6
-        Me.LicenseMenuItemB.Text = "Registration"
+        Me.RegistrationMenuItem.Index = 6
+        Me.RegistrationMenuItem.Text = "Registration"
         '
-        'EighthMenuItem
+        'Separator3MenuItem
         '
-        Me.EighthMenuItem.Index = 7
-        Me.EighthMenuItem.Text = "-"
+        Me.Separator3MenuItem.Index = 7
+        Me.Separator3MenuItem.Text = "-"
         '
-        'NinthMenuItem
+        'AboutMenuItem
         '
-        Me.NinthMenuItem.Index = 8
-        Me.NinthMenuItem.Text = "About Us"
+        Me.AboutMenuItem.Index = 8
+        Me.AboutMenuItem.Text = "About Us"
         '
-        'TenthMenuItem
+        'ExitMenuItem
         '
-        Me.TenthMenuItem.Index = 1
-        Me.TenthMenuItem.Text = "Exit"
+        Me.ExitMenuItem.Index = 1
+        Me.ExitMenuItem.Text = "Exit"
         '
         'picFB
         '

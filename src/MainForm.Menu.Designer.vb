@@ -3,16 +3,16 @@ Partial Class MainForm
 
     Friend WithEvents PdfFileDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents MenuBar As System.Windows.Forms.MainMenu
-    Friend WithEvents FileMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents FirstMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents SecondMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents ThirdMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents FourthMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents FifthMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents LicenseMenuItemA As System.Windows.Forms.MenuItem
-    Friend WithEvents LicenseMenuItemB As System.Windows.Forms.MenuItem
-    Friend WithEvents EighthMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents NinthMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents TenthMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.MenuItem
+    Friend WithEvents HelpMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents TutorialMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents Separator1MenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents UpdatesMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents Separator2MenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents PurchaseMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents RegistrationMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents Separator3MenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents AboutMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ExitMenuItem As System.Windows.Forms.MenuItem
     Friend WithEvents OutputFolderDialog As System.Windows.Forms.FolderBrowserDialog
 End Class

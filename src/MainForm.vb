@@ -140,9 +140,9 @@ Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.Event
 
     Else
         Me.Text = My.Application.Info.Title & " V" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor.ToString("00") & " (Registered Version)"
-        LicenseMenuItemB.Enabled = False
+        RegistrationMenuItem.Enabled = False
 
-        LicenseMenuItemA.Enabled = False
+        PurchaseMenuItem.Enabled = False
 
 
     End If

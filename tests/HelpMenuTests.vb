@@ -2,13 +2,13 @@ Public Class HelpMenuTests
     <Fact>
     Public Sub AboutRegistrationAndExitOpenTheirWindows()
         Using dialogs As New Dialogs(), form As MainForm = OpenMainForm()
-            form.NinthMenuItem.PerformClick()
+            form.AboutMenuItem.PerformClick()
             Assert.Equal("About Us|", dialogs.Last())
-            form.LicenseMenuItemB.PerformClick()
+            form.RegistrationMenuItem.PerformClick()
             Assert.Equal("Registration|", dialogs.Last())
 
             dialogs.Answer(DialogResult.No)
-            form.TenthMenuItem.PerformClick()
+            form.ExitMenuItem.PerformClick()
             Assert.Equal("Confirm Exit|Confirm exit?", dialogs.Last())
             Assert.True(form.Visible)
             dialogs.Answer(DialogResult.Yes)
@@ -28,12 +28,12 @@ Public Class HelpMenuTests
     Public Sub HelpTutorialUpdatesAndPurchaseReachTheShell()
         Using dialogs As New Dialogs(), form As MainForm = OpenMainForm()
             Dim logged As Integer = LogText().Length
-            For Each item As MenuItem In {form.FirstMenuItem, form.SecondMenuItem, form.FourthMenuItem, form.LicenseMenuItemA}
+            For Each item As MenuItem In {form.HelpMenuItem, form.TutorialMenuItem, form.UpdatesMenuItem, form.PurchaseMenuItem}
                 item.PerformClick()
             Next
             ' Mono cannot open pages or files through the shell here: each handler logs that.
             Dim log As String = LogText().Substring(logged)
-            For Each handler As String In {"MenuItem_1_Click", "MenuItem_2_Click", "MenuItem_4_Click", "MenuItem_6_Click"}
+            For Each handler As String In {"HelpMenuItem_Click", "TutorialMenuItem_Click", "UpdatesMenuItem_Click", "PurchaseMenuItem_Click"}
                 Assert.Contains("MainForm -> " & handler, log)
             Next
         End Using
