@@ -20,7 +20,7 @@ Partial Public Class MainForm
     Private Sub ExportAttachments(ByRef doc As QPL_v1711.Library, ByVal extractedFolder As String)
         Try
             Dim chilkatCSV As Chilkat.Csv = Nothing
-            Dim IndexFile As Integer
+            Dim rowIndex As Integer
 
             doc.EmbeddedFileCount()
             If _csvLogCheckBox.Checked = True Then
@@ -30,15 +30,15 @@ Partial Public Class MainForm
                 ' extractedFolder.
                 If System.IO.File.Exists(txtOutput.Tag.ToString & "\" & "PDF Attachments.csv") Then
                     chilkatCSV.LoadFile2(txtOutput.Tag.ToString & "\" & "PDF Attachments.csv", "utf-8")
-                    ' Appends after the rows already in the log. With 3 data rows, IndexFile
+                    ' Appends after the rows already in the log. With 3 data rows, rowIndex
                     ' becomes 2 and the next entry goes to row 3.
-                    IndexFile = chilkatCSV.NumRows - 1
+                    rowIndex = chilkatCSV.NumRows - 1
                 Else
                     chilkatCSV.SetColumnName(0, "Source PDF Name")
                     chilkatCSV.SetColumnName(1, "Extracted Attachment (File Name)")
                     chilkatCSV.SetColumnName(2, "Date/Time")
                     ' Starting at -1 puts the first logged file in row 0, below the header.
-                    IndexFile = -1
+                    rowIndex = -1
                 End If
             End If
 
@@ -65,10 +65,10 @@ Partial Public Class MainForm
                     ' Only writes a row when the library returns 1, so files that fail to extract
                     ' are never logged.
                     If attachResult = 1 AndAlso _csvLogCheckBox.Checked = True Then
-                        IndexFile = IndexFile + 1
-                        chilkatCSV.SetCell(IndexFile, 0, txtSPDF.Tag.ToString)
-                        chilkatCSV.SetCell(IndexFile, 1, exportPath)
-                        chilkatCSV.SetCell(IndexFile, 2, System.DateTime.Now.ToString)
+                        rowIndex = rowIndex + 1
+                        chilkatCSV.SetCell(rowIndex, 0, txtSPDF.Tag.ToString)
+                        chilkatCSV.SetCell(rowIndex, 1, exportPath)
+                        chilkatCSV.SetCell(rowIndex, 2, System.DateTime.Now.ToString)
                     End If
 
                 End If

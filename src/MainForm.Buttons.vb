@@ -334,19 +334,19 @@ Partial Public Class MainForm
 
 #Region "Extract Initialize"
 
-            Dim mPdf2 As New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
+            Dim pdfLibrary As New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _commonFilesPath & "\Velnevex Computer\Support\SP.dll"))
 
-            mPdf2.UnlockKey("YOUR-LICENSE-KEY")
+            pdfLibrary.UnlockKey("YOUR-LICENSE-KEY")
 
-            Dim mRet As Long = mPdf2.LoadFromFile(txtSPDF.Tag.ToString, _outputPath)
+            Dim mRet As Long = pdfLibrary.LoadFromFile(txtSPDF.Tag.ToString, _password)
 
             ' An encrypted file is decrypted before its images are searched. A zero result
             ' from Decrypt is reported as a password error, and the image list is emptied.
-            If mPdf2.EncryptionStatus() <> 0 Then
-                mRet = mPdf2.Decrypt()
+            If pdfLibrary.EncryptionStatus() <> 0 Then
+                mRet = pdfLibrary.Decrypt()
                 If mRet = 0 Then
                     MessageBox.Show("Password Error!", "Password Error!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    mPdf2 = Nothing
+                    pdfLibrary = Nothing
 
                     clbImage.Items.Clear()
 
@@ -359,17 +359,17 @@ Partial Public Class MainForm
 
             ' FindImages builds the image list that GetImageID reads by position, so it must
             ' run first.
-            mPdf2.FindImages()
+            pdfLibrary.FindImages()
 
-            Dim imgid As Int32 = mPdf2.GetImageID(imageIndex)
+            Dim imgid As Int32 = pdfLibrary.GetImageID(imageIndex)
 
-            mPdf2.SelectImage(imgid)
+            pdfLibrary.SelectImage(imgid)
 
             ' Every preview writes the same file name in the working folder, overwriting the
             ' previous render.
-            mPdf2.SaveImageToFile(AppSupport.TempFolder & "\Render.bmp")
+            pdfLibrary.SaveImageToFile(AppSupport.TempFolder & "\Render.bmp")
 
-            mPdf2 = Nothing
+            pdfLibrary = Nothing
 
 #End Region
 
@@ -600,17 +600,17 @@ Partial Public Class MainForm
             cmdStart.Enabled = False
             cmdStart.Text = "Working..."
 
-            Dim pT As New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
+            Dim pdfLibrary As New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _commonFilesPath & "\Velnevex Computer\Support\SP.dll"))
 
-            pT.UnlockKey("YOUR-LICENSE-KEY")
+            pdfLibrary.UnlockKey("YOUR-LICENSE-KEY")
 
             cmdStart.Text = "Loading source PDF file..."
 
-            ' For type 0 the document is not loaded here; ExtractPages is given _outputPath
+            ' For type 0 the document is not loaded here; ExtractPages is given _password
             ' along with the library instance.
             If cmbType.SelectedIndex <> 0 Then
 
-                Dim mRet As Long = pT.LoadFromFile(txtSPDF.Tag.ToString, _outputPath)
+                Dim mRet As Long = pdfLibrary.LoadFromFile(txtSPDF.Tag.ToString, _password)
                 ' A zero result from LoadFromFile is reported as a password error, as is a
                 ' zero result from Decrypt on an encrypted file. Both paths restore the start
                 ' button before leaving.
@@ -618,16 +618,16 @@ Partial Public Class MainForm
                     MessageBox.Show("Password Error!", "Password Error!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     cmdStart.Enabled = True
                     cmdStart.Text = "Start &Extraction"
-                    pT = Nothing
+                    pdfLibrary = Nothing
                     Exit Sub
                 Else
-                    If pT.EncryptionStatus() <> 0 Then
-                        mRet = pT.Decrypt()
+                    If pdfLibrary.EncryptionStatus() <> 0 Then
+                        mRet = pdfLibrary.Decrypt()
                         If mRet = 0 Then
                             MessageBox.Show("Password Error!", "Password Error!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             cmdStart.Enabled = True
                             cmdStart.Text = "Start &Extraction"
-                            pT = Nothing
+                            pdfLibrary = Nothing
                             Exit Sub
                         End If
                     End If
@@ -651,19 +651,19 @@ Partial Public Class MainForm
             ' Index map: 0 pages, 1 text, 2 page images, 3 embedded images, 4 attachments.
             Select Case cmbType.SelectedIndex
                 Case 0
-                    ExtractPages(pT, _outputPath, strOut)
+                    ExtractPages(pdfLibrary, _password, strOut)
                 Case 1
-                    ExtractPagesToText(pT, strOut)
+                    ExtractPagesToText(pdfLibrary, strOut)
                 Case 2
-                    ExtractPagesAsImages(pT, strOut)
+                    ExtractPagesAsImages(pdfLibrary, strOut)
                 Case 3
-                    ExtractEmbeddedImages(pT, strOut)
+                    ExtractEmbeddedImages(pdfLibrary, strOut)
                 Case 4
-                    ExportAttachments(pT, strOut)
+                    ExportAttachments(pdfLibrary, strOut)
             End Select
 
 
-            pT = Nothing
+            pdfLibrary = Nothing
 
             cmdStart.Enabled = True
             cmdStart.Text = "Start &Extraction"

@@ -79,7 +79,7 @@ Partial Public Class MainForm
     Friend WithEvents lstCPages As System.Windows.Forms.CheckedListBox
 
     Private _pageCount As Integer
-    Private _appBasePath As String
-    Private _outputPath As String
+    Private _commonFilesPath As String
+    Private _password As String
     Private _isInitialized As Boolean
 End Class

@@ -142,10 +142,10 @@ Partial Public Class MainForm
             ' A new library instance is created on each call, separate from the instance passed to
             ' the other methods. In debug mode the DLL is loaded from its install folder,
             ' otherwise from the application folder.
-            pdfLibrary = New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
+            pdfLibrary = New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _commonFilesPath & "\Velnevex Computer\Support\SP.dll"))
             pdfLibrary.UnlockKey("YOUR-QUICK-PDF-LIBRARY-LICENSE-KEY")
 
-            Dim result As Long = pdfLibrary.ExtractFilePagesEx(Me.txtSPDF.Tag.ToString, Me._outputPath, outputFile, pageRange, 1)
+            Dim result As Long = pdfLibrary.ExtractFilePagesEx(Me.txtSPDF.Tag.ToString, Me._password, outputFile, pageRange, 1)
 
             If result = 0 Then
                 pdfLibrary = Nothing
@@ -435,7 +435,7 @@ Partial Public Class MainForm
                     If Not File.Exists(iniPath) Then
                         ' The settings file is copied into the temp folder only once. Each page
                         ' then rewrites the format keys in that copy.
-                        File.Copy(_appBasePath & "\Velnevex Computer\System\i_view32.ini", iniPath)
+                        File.Copy(_commonFilesPath & "\Velnevex Computer\System\i_view32.ini", iniPath)
                     End If
 
                     Dim settings As New IniFile()
@@ -457,7 +457,7 @@ Partial Public Class MainForm
 
                     Dim converter As New System.Diagnostics.Process()
 
-                    converter.StartInfo.FileName = (_appBasePath & "\Velnevex Computer\System\SI.dll").Replace("\"c, Path.DirectorySeparatorChar)
+                    converter.StartInfo.FileName = (_commonFilesPath & "\Velnevex Computer\System\SI.dll").Replace("\"c, Path.DirectorySeparatorChar)
                     ' /ini points at the temp folder holding the settings written above.
                     ' demoOptions and dpiOption each begin with a space, so they join the argument
                     ' string as is.

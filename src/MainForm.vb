@@ -71,7 +71,7 @@ Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.Event
     OptText1.Checked = True
 
     'Find Common Files Folder
-    _appBasePath = Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
+    _commonFilesPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
     ' Entry Path Ready
     AppSupport.AppPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 
@@ -481,7 +481,7 @@ End Sub
         Dim attachment_total As Integer
 
         Dim pWin As CustomFormInput
-        Dim E As QPL_v1711.Library
+        Dim pdfLibrary As QPL_v1711.Library
         Dim rst As DialogResult
         Dim embeddedFileName As String 'Only name of File without location
 
@@ -491,23 +491,23 @@ End Sub
         SelectSourceButton.Text = "Working..."
         My.Application.DoEvents()  'Refresh File List Before Processing!
 
-        _outputPath = ""
+        _password = ""
         clbImage.Items.Clear()
         clbAttachment.Items.Clear()
 
-            E = New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _appBasePath & "\Velnevex Computer\Support\SP.dll"))
+            pdfLibrary = New QPL_v1711.Library(If(AppSupport.IsDebugMode, "c:\Program Files\Foxit Quick PDF Library 17.11\DLL\DebenuPDFLibraryDLL1711.dll", _commonFilesPath & "\Velnevex Computer\Support\SP.dll"))
 
 
-        E.UnlockKey("YOUR-LICENSE-KEY")
+        pdfLibrary.UnlockKey("YOUR-LICENSE-KEY")
 
-        r = E.LoadFromFile(fileName, "")
+        r = pdfLibrary.LoadFromFile(fileName, "")
 
         If r = 0 Then
-Step_1:
+AskPassword:
             pWin = New CustomFormInput
-            pWin.SetupInput("Selected PDF file is password protected! Please enter the password:", "Need Password to Open", _outputPath, "*", "", False)
+            pWin.SetupInput("Selected PDF file is password protected! Please enter the password:", "Need Password to Open", _password, "*", "", False)
             rst = pWin.ShowDialog
-            _outputPath = pWin.txtInput.Text
+            _password = pWin.txtInput.Text
             pWin.Close()
             pWin.Dispose()
 
@@ -520,11 +520,11 @@ Step_1:
                 lblType.Enabled = False
                 cmbType.Enabled = False
 
-                E = Nothing
+                pdfLibrary = Nothing
                 Return
             End If
 
-            r = E.LoadFromFile(fileName, _outputPath)
+            r = pdfLibrary.LoadFromFile(fileName, _password)
 
             If r = 0 Then
                 If MessageBox.Show("Wrong password! would you like to try again?", "Wrong Password", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -536,18 +536,18 @@ Step_1:
                     lblType.Enabled = False
                     cmbType.Enabled = False
 
-                    E = Nothing
+                    pdfLibrary = Nothing
                     Return
                 Else
-                    GoTo Step_1
+                    GoTo AskPassword
                 End If
             End If
 
         End If
 
-            _pageCount = E.PageCount
+            _pageCount = pdfLibrary.PageCount
 
-        For i = 1 To E.PageCount() Step 1
+        For i = 1 To pdfLibrary.PageCount() Step 1
             lstCPages.Items.Add("Page " & i.ToString)
         Next i
 
@@ -555,15 +555,15 @@ Step_1:
             ShowPathInTextBox(fileName, txtSPDF, True)
 
             'Images Calculation
-            image_total = E.FindImages()
+            image_total = pdfLibrary.FindImages()
             If image_total > 0 Then
                 For i = 1 To image_total Step 1
-                    clbImage.Items.Add(E.GetImageID(i))
+                    clbImage.Items.Add(pdfLibrary.GetImageID(i))
                 Next i
             End If
 
             'Attachments Calculation
-            attachment_total = E.EmbeddedFileCount
+            attachment_total = pdfLibrary.EmbeddedFileCount
 
             If attachment_total <> 0 Then
 
@@ -571,7 +571,7 @@ Step_1:
 
 
                     'Only file name
-                    embeddedFileName = E.GetEmbeddedFileStrProperty(i, 1)
+                    embeddedFileName = pdfLibrary.GetEmbeddedFileStrProperty(i, 1)
 
                     'Does the embedded file name include the path? If so strip it out. Some PDF authoring tools include the path for the embedded file name.
                     If (embeddedFileName.IndexOf("\") <> -1) Then
@@ -586,7 +586,7 @@ Step_1:
             End If
 
 
-            E = Nothing
+            pdfLibrary = Nothing
 
         If chkOutput.Checked Then
 

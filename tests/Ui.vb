@@ -102,7 +102,7 @@ Friend Module Program
     ''' source loaded (types 1-4) with the password given when it was opened, then the extraction.
     ''' </summary>
     Public Sub Extract(ByVal form As MainForm, ByVal outputFolder As String)
-        Dim password As String = CStr(GetType(MainForm).GetField("_outputPath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form))
+        Dim password As String = CStr(GetType(MainForm).GetField("_password", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form))
         Dim library As New QPL_v1711.Library("")
         library.UnlockKey("")
         Dim type As Integer = form.cmbType.SelectedIndex
