@@ -3,10 +3,6 @@ Imports System.IO
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-
-#End Region
-
 #Region "Pages"
 
     ' clear all selected pages
@@ -161,7 +157,7 @@ Partial Public Class MainForm
             FilterPageRange = String.Empty
 
             For I As Integer = 1 To MyString.Length
-                Select Case Convert.ToInt32(Convert.ToChar(MyString.Substring(I - 1, 1)))
+                Select Case AscW(MyString.Chars(I - 1))
 
                     ' Codes 44 and 45 are the comma and dash, and 48 to 57 are the digits 0-9.
                     ' Every other character is dropped.
@@ -361,9 +357,7 @@ Partial Public Class MainForm
             ' run first.
             pdfLibrary.FindImages()
 
-            Dim imgid As Int32 = pdfLibrary.GetImageID(imageIndex)
-
-            pdfLibrary.SelectImage(imgid)
+            pdfLibrary.SelectImage(pdfLibrary.GetImageID(imageIndex))
 
             ' Every preview writes the same file name in the working folder, overwriting the
             ' previous render.

@@ -262,18 +262,11 @@ Private Sub ShowPathInTextBox(ByVal fullPath As String, ByRef textBox As System.
     Try
 
         Dim strPath As String
-        Dim l As Integer
-        Dim fon As Font
-        Dim fmt As TextFormatFlags
 
 
         strPath = String.Copy(fullPath)
 
-        l = textBox.Width
-        fon = textBox.Font
-        fmt = TextFormatFlags.PathEllipsis
-
-        TextRenderer.MeasureText(strPath, fon, New Size(l, 0), fmt Or TextFormatFlags.ModifyString)
+        TextRenderer.MeasureText(strPath, textBox.Font, New Size(textBox.Width, 0), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
 
         textBox.Text = strPath
 
