@@ -28,7 +28,7 @@ Friend Module AppSupport
     ''' </summary>
     Public ReadOnly Property IsTestMode As Boolean
         Get
-            Return SettingsAccess.Settings.IsTestMode
+            Return My.Settings.IsTestMode
         End Get
     End Property
 

@@ -28,7 +28,7 @@ Public Class RegistrationTests
         Dim server As Process = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(BinFolder, "licence_server.py") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
             WaitForPort(8080)
-            SettingsAccess.Settings("IsTestMode") = True
+            PdfExtractor.My.Settings("IsTestMode") = True
             Using dialogs As New Dialogs(), main As MainForm = OpenMainForm()
                 Dim logged As Integer = LogText().Length
                 Assert.StartsWith("Unexpected Error Occurred|", Register(dialogs, "user@example.com", "secret1"))
@@ -39,7 +39,7 @@ Public Class RegistrationTests
             server.Kill()
             Assert.Equal("POST /DW/Vendor-New/wwEnc.php Data appID", server.StandardOutput.ReadLine())
         Finally
-            SettingsAccess.Settings("IsTestMode") = False
+            PdfExtractor.My.Settings("IsTestMode") = False
             If Not server.HasExited Then server.Kill()
         End Try
     End Sub
