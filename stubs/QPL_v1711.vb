@@ -83,26 +83,29 @@ Namespace QPL_v1711
 
         ''' <summary>1 JPEG data, 2 a bitmap it can decode, 0 otherwise.</summary>
         Public Function ImageType() As Integer
-            Dim filter As IToken = Nothing
-            If _image.ImageDictionary.TryGet(NameToken.Filter, filter) AndAlso filter.ToString().Contains("DCTDecode") Then
+            If IsJpeg() Then
                 Return 1
             End If
             Dim png As Byte() = Nothing
             Return If(_image.TryGetPng(png), 2, 0)
         End Function
 
+        Private Function IsJpeg() As Boolean
+            Dim filter As IToken = Nothing
+            Return _image.ImageDictionary.TryGet(NameToken.Filter, filter) AndAlso filter.ToString().Contains("DCTDecode")
+        End Function
+
+        ''' <summary>Writes JPEG data as it is, or decodes the image once and writes it as BMP.</summary>
         Public Function SaveImageToFile(ByVal fileName As String) As Integer
             Try
-                Select Case ImageType()
-                    Case 1
-                        File.WriteAllBytes(fileName, _image.RawMemory.ToArray())
-                    Case 2
-                        Dim png As Byte() = Nothing
-                        _image.TryGetPng(png)
-                        SaveAsBmp(png, fileName)
-                    Case Else
-                        Return 0
-                End Select
+                Dim png As Byte() = Nothing
+                If IsJpeg() Then
+                    File.WriteAllBytes(fileName, _image.RawMemory.ToArray())
+                ElseIf _image.TryGetPng(png) Then
+                    SaveAsBmp(png, fileName)
+                Else
+                    Return 0
+                End If
                 Return 1
             Catch
                 Return 0
